@@ -56,7 +56,7 @@ Public Class Dialog1
                 End If
             End If
             If vcred Then
-                CorrePrograma("c:\temp\vcredist13.msi ", "/passive /norestart")
+                CorrePrograma("C:\temp\vcredist13.msi", "/passive /norestart")
             End If
 
             'solo se chequea si esta instalado para no volver a instalar lo mismo.

@@ -67,12 +67,12 @@ Public Class Dialog2
                 End
             End If
 
-            If Descarga(ruta_server & "/vfp.exe", ruta_temp & "\VFP.exe") = False Then
+            If Descarga(ruta_server & "/vfp.exe", ruta_temp & "\vfp.exe") = False Then
                 DestroyHandle()
                 End
             End If
 
-            If Descarga(ruta_server & "/vfp2.exe", ruta_temp & "\VFP2.exe") = False Then
+            If Descarga(ruta_server & "/vfp2.exe", ruta_temp & "\vfp2.exe") = False Then
                 DestroyHandle()
                 End
             End If
@@ -533,8 +533,8 @@ Public Class Dialog2
         strCambiar = strCambiar.Replace("CLAVE", rc_claveCorreo)
         strCambiar = strCambiar.Replace("PUERTO", rc_puertoCorreo)
         strCambiar = strCambiar.Replace("TURNO", rc_Turnos)
-        strCambiar = strCambiar.Replace("ESPERA", rc_TmpVisible)
-        strCambiar = strCambiar.Replace("VISIBLE", rc_TmpEspaciado)
+        strCambiar = strCambiar.Replace("ESPERA", rc_TmpEspaciado)
+        strCambiar = strCambiar.Replace("VISIBLE", rc_TmpVisible)
         strCambiar = strCambiar.Replace("COMPRO", rc_Impresion)
         File.WriteAllText(ArcDestino & NomArc, strCambiar)
 

@@ -34,7 +34,7 @@ Public Class Dialog4
     End Sub
 
     Private Sub chkXpyme_CheckedChanged(sender As Object, e As EventArgs) Handles chkXpyme.CheckedChanged
-        instalaXpyme = chkXpyme.Checked
+        instalaPririrex = chkXpyme.Checked
     End Sub
 
     ''' <summary>
@@ -43,7 +43,7 @@ Public Class Dialog4
     ''' </summary>
     Private Sub Dialog4_Load(sender As Object, e As EventArgs) Handles Me.Load
 
-        instalaXpyme = True
+        instalaPririrex = True
         chkXpyme.Checked = True
 
         'Activan

@@ -1,0 +1,3 @@
+Public Class Dialog5
+
+End Class
