@@ -26,6 +26,7 @@ Public Class Dialog2
 
 
         f5.Show()
+        Application.DoEvents()
         MatarProcesos()
 
         Try

@@ -19,6 +19,8 @@ dotnet build "$raiz/stubs/Instalador" -nologo -v q -o "$TRABAJO/instalador" >/de
 stub="$TRABAJO/instalador/Instalador.exe"
 mkdir -p "$TRABAJO/bin"
 for p in msiexec taskkill schtasks.exe regsvr32; do cp "$stub" "$TRABAJO/bin/$p"; chmod +x "$TRABAJO/bin/$p"; done
+# Lo que se ejecuta con UseShellExecute (schtasks.exe), Mono lo lanza desde la carpeta de trabajo.
+cp "$stub" "$TRABAJO/schtasks.exe"
 
 s="$TRABAJO/servidor"; a="$TRABAJO/armado"
 rm -rf "$s" "$a"; mkdir -p "$s" "$a"
@@ -54,7 +56,10 @@ for rut in $(mysql -N -e "SELECT rut FROM clientes.empresas"); do
     empaquetar "$rut/update.zip" empresa.txt "$rut"
 done
 
-if ! python3 -c "import socket; socket.create_connection(('127.0.0.1', 8765), 1)" 2>/dev/null; then
+# Con --sin-servidor, el servidor de descargas queda detenido (para ver el error de red del inicio).
+if [ "${1:-}" = --sin-servidor ]; then
+    pkill -f "http.server 8765" || true
+elif ! python3 -c "import socket; socket.create_connection(('127.0.0.1', 8765), 1)" 2>/dev/null; then
     nohup python3 -m http.server 8765 --bind 127.0.0.1 --directory "$s" > "$TRABAJO/servidor.log" 2>&1 &
     sleep 1
 fi
