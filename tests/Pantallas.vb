@@ -9,6 +9,8 @@ Imports System.Threading
 ' (Dialog4) la atiende alAbrir.
 Public Module Pantallas
     Public ReadOnly Trabajo As String = If(Environment.GetEnvironmentVariable("TRABAJO"), "/tmp/actualizador")
+    ' Donde Dialog1 guarda los RUTs de la empresa registrada.
+    Public Const Guardados As String = "c:\windows\info.mem"
 
     Sub New()
         Dim carpeta = Path.Combine(Trabajo, "pruebas")

@@ -2,7 +2,6 @@ Imports Actualizador
 
 ' Dialog1_Load: comprueba el servidor, instala los requisitos y recupera los RUTs guardados.
 Public Class PruebasInicio
-    Private Const Guardados As String = "c:\windows\info.mem"
 
     <Fact>
     Public Sub Inicio_instala_los_requisitos_y_recupera_los_RUTs_guardados()

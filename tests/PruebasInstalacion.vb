@@ -11,7 +11,7 @@ Public Class PruebasInstalacion
         Dim visibles As Boolean
         Dim mensajes = EnVentanas(
             Sub()
-                File.Delete("c:\windows\info.mem")
+                File.Delete(Guardados)
                 Dim f As New Dialog1
                 f.Show()
                 Registrar(f, "76123456-0", "12345678-5")

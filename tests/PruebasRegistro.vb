@@ -4,7 +4,6 @@ Imports System.Reflection
 ' Aceptar de Dialog1 (ConsultaDB contra MariaDB), el olvido de la empresa en Dialog2 y la
 ' elección de componentes en Dialog4.
 Public Class PruebasRegistro
-    Private Const Guardados As String = "c:\windows\info.mem"
 
     <Fact>
     Public Sub Los_RUTs_de_una_empresa_abren_Dialog2_con_su_nombre_y_se_guardan()
