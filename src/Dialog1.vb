@@ -22,6 +22,7 @@ Public Class Dialog1
         Catch Excep As Exception
             MsgBox(vbNewLine & Excep.Message)
             Application.Exit()
+            Exit Sub
         End Try
 
         Me.Hide()
@@ -83,6 +84,7 @@ Public Class Dialog1
                 Catch Excep As Exception
                     MsgBox(vbNewLine & Excep.Message)
                     Application.Exit()
+                    Exit Sub
                 End Try
             End If
             If My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\MySQL AB\MySQL Connector/ODBC 5.3", "Version", Nothing) Is Nothing Then

@@ -394,6 +394,7 @@ Public Class Dialog2
             Catch ex As Exception
                 MsgBox(vbNewLine & ex.Message)
                 Application.Exit()
+                Exit Sub
             End Try
 
             If shorcutRelojControl = True Then
@@ -498,7 +499,7 @@ Public Class Dialog2
         archivoConfig = "<?xml version=""1.0"" encoding=""utf-8""?>
                    <configuration>
                        <startup>
-                           <supportedRuntime version="" v4.0"" sku="" .NETFramework,Version=v4.8"" />
+                           <supportedRuntime version=""v4.0"" sku="".NETFramework,Version=v4.8"" />
                        </startup>
                        <appSettings>
                            <add key=""connString"" value=""CONN""/>
@@ -514,10 +515,10 @@ Public Class Dialog2
                            <add key=""rutalog"" value=""huellero.txt""/>
                        </appSettings>
                        <runtime>
-                           <assemblyBinding xmlns="" urn:schemas-Microsoft - com:asm.v1"">
+                           <assemblyBinding xmlns=""urn:schemas-microsoft-com:asm.v1"">
                                <dependentAssembly>
-                                   <assemblyIdentity name="" System.Runtime.CompilerServices.Unsafe"" publicKeyToken="" b03f5f7f11d50a3a"" culture="" neutral""/>
-                                   <bindingRedirect oldVersion="" 0.0.0.0-5.0.0.0"" newVersion="" 5.0.0.0""/>
+                                   <assemblyIdentity name=""System.Runtime.CompilerServices.Unsafe"" publicKeyToken=""b03f5f7f11d50a3a"" culture=""neutral""/>
+                                   <bindingRedirect oldVersion=""0.0.0.0-5.0.0.0"" newVersion=""5.0.0.0""/>
                                </dependentAssembly>
                            </assemblyBinding>
                        </runtime>

@@ -52,4 +52,16 @@ Public Class PruebasInicio
             rutaServidor = servidor
         End Try
     End Sub
+
+    <Fact>
+    Public Sub Si_msiexec_no_arranca_el_inicio_avisa_y_no_sigue_instalando()
+        Dim msiexec = Path.Combine(Trabajo, "bin", "msiexec")
+        File.Move(msiexec, msiexec & ".oculto")
+        Try
+            Dim mensajes = EnVentanas(Sub() Call New Dialog1().Show())
+            Assert.Contains("msiexec", mensajes.Single())
+        Finally
+            File.Move(msiexec & ".oculto", msiexec)
+        End Try
+    End Sub
 End Class

@@ -7,7 +7,8 @@ Public Class PruebasInstalacion
     Private Shared ReadOnly Accesos As String() = {"PRIRIREX", "Pririrex Totem", "Pririrex Monitores", "Reloj Control"}
 
     ' Registra la empresa con todo activo, elige en Dialog4 cada casilla e instala.
-    Private Shared Function Instalar(ByRef casillasVisibles As Boolean) As List(Of String)
+    ' antes corre justo antes de pulsar Instalar.
+    Private Shared Function Instalar(ByRef casillasVisibles As Boolean, Optional antes As Action = Nothing) As List(Of String)
         Dim visibles As Boolean
         Dim mensajes = EnVentanas(
             Sub()
@@ -25,6 +26,7 @@ Public Class PruebasInstalacion
                 For Each c In casillas
                     c.Checked = True
                 Next
+                antes?.Invoke()
                 f4.Instalar_Button.PerformClick()
             End Sub)
         casillasVisibles = visibles
@@ -49,7 +51,10 @@ Public Class PruebasInstalacion
         Assert.False(Directory.Exists("c:\instalacion"))
 
         Dim config = File.ReadAllText("C:\pririrex\utils\reloj_control\DemoDP4500.exe.config")
-        For Each ajuste In {"servidorRC"" value=""smtp.ejemplo.cl", "puertoRC"" value=""587", "minEspera"" value=""5", "tmpVisible"" value=""15"}
+        For Each ajuste In {"servidorRC"" value=""smtp.ejemplo.cl", "puertoRC"" value=""587", "minEspera"" value=""5", "tmpVisible"" value=""15",
+                            "<supportedRuntime version=""v4.0"" sku="".NETFramework,Version=v4.8""", "<assemblyBinding xmlns=""urn:schemas-microsoft-com:asm.v1"">",
+                            "<assemblyIdentity name=""System.Runtime.CompilerServices.Unsafe"" publicKeyToken=""b03f5f7f11d50a3a"" culture=""neutral""",
+                            "<bindingRedirect oldVersion=""0.0.0.0-5.0.0.0"" newVersion=""5.0.0.0""/>"}
             Assert.Contains(ajuste, config)
         Next
         Dim conexion = Regex.Match(config, "connString"" value=""([^""]+)""").Groups(1).Value
@@ -74,5 +79,16 @@ Public Class PruebasInstalacion
         Assert.StartsWith("Su sistema ha sido instalado satisfactoriamente.", mensajes.Single())
         Assert.Equal("76123456-0", File.ReadAllText("C:\pririrex\empresa.txt").Trim())
         Assert.Equal(registrados, Regex.Matches(Registros(), "regsvr32").Count)
+    End Sub
+
+    <Fact>
+    Public Sub Si_el_instalador_del_huellero_no_arranca_avisa_y_no_informa_exito()
+        Dim msiexec = Path.Combine(Trabajo, "bin", "msiexec")
+        Try
+            Dim mensajes = Instalar(Nothing, Sub() File.Move(msiexec, msiexec & ".oculto"))
+            Assert.Contains("msiexec", mensajes.Single())
+        Finally
+            File.Move(msiexec & ".oculto", msiexec)
+        End Try
     End Sub
 End Class
