@@ -189,11 +189,11 @@ Public Class Dialog2
             UnZip("C:\pririrex", ruta_temp & "\update.zip")
             CreateShortCut("c:\pririrex\pririrex.exe", desktopDirectory, "PRIRIREX", "c:\pririrex\")
 
-            Dim txd_impr_res As Integer = 0
+            Dim resultadoOCX As Integer = 0
 
-            txd_impr_res = DescargarOCX("richtx32.ocx")
+            resultadoOCX = DescargarOCX("richtx32.ocx")
 
-            If (txd_impr_res <> 0) And (txd_impr_res <> 10) Then
+            If (resultadoOCX <> 0) And (resultadoOCX <> 10) Then
                 DestroyHandle()
                 End
             End If
