@@ -490,7 +490,6 @@ Public Class Dialog2
 
         Dim archivoConfig As String
         Dim strCambiar As String
-        Dim dbDlg As String
         Dim dbEnc As String
         Dim ArcDestino As String
         Dim NomArc As String
@@ -524,8 +523,7 @@ Public Class Dialog2
                        </runtime>
                    </configuration>"
 
-        dbDlg = cifrar(crearString())
-        dbEnc = dbDlg
+        dbEnc = cifrar(crearString())
         NomArc = "DemoDP4500.exe.config"
         ArcDestino = "C:\pririrex\utils\reloj_control\"
         strCambiar = archivoConfig
@@ -543,7 +541,7 @@ Public Class Dialog2
 
     End Sub
 
-    Function crearString()
+    Function crearString() As String
 
 
         Return "server=db1.example;port=SERVIDOR;userid=<usuario>;password=<contrasena>;database=pririrexNRO".Replace("SERVIDOR", servidor).Replace("NRO", id_empresa.PadLeft(3, "0"))
