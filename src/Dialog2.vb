@@ -464,9 +464,9 @@ Public Class Dialog2
     End Sub
 
     Private Sub Label1_Click(sender As Object, e As EventArgs) Handles Label1.Click
-        Dim respuesta As String = MessageBox.Show("¿Desea volver a iniciar el registro de la empresa en su computador?. Necesitará el RUT de la empresa y el RUT del representante legal para volver a utilizar este instalador", "¿Está seguro?", MessageBoxButtons.OKCancel, MessageBoxIcon.Information)
+        Dim respuesta As DialogResult = MessageBox.Show("¿Desea volver a iniciar el registro de la empresa en su computador?. Necesitará el RUT de la empresa y el RUT del representante legal para volver a utilizar este instalador", "¿Está seguro?", MessageBoxButtons.OKCancel, MessageBoxIcon.Information)
 
-        If respuesta = vbOK Then
+        If respuesta = Windows.Forms.DialogResult.OK Then
             Try
                 File.Delete("c:\windows\info.mem")
                 MessageBox.Show("Configuración de empresa borrada, renicie la aplicación", "Realizado", MessageBoxButtons.OK, MessageBoxIcon.Information)
