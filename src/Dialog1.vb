@@ -1,7 +1,6 @@
 Imports System.Text.RegularExpressions
 Imports System.IO
 Public Class Dialog1
-    Dim i As Short = "0"
     Dim rutaServidor As String = Module1.rutaServidor
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click

@@ -6,7 +6,6 @@ Imports System.Windows.Forms
 ''' </summary>
 Public Class Dialog4
 
-    Private rutaServidor As String = Module1.rutaServidor
     Private Sub Instalar_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Instalar_Button.Click
 
 
